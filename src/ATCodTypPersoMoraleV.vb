@@ -1,0 +1,19 @@
+Option Strict Off
+Option Explicit On
+
+'''<remarks/>
+<System.Xml.Serialization.XmlTypeAttribute(Namespace:="http://www.minefi.gouv.fr/cp/demat/docbudgetaire")> _
+Public Enum ATCodTypPersoMoraleV
+
+    '''<remarks/>
+    U
+
+    '''<remarks/>
+    P
+
+    '''<remarks/>
+    E
+
+    '''<remarks/>
+    X
+End Enum

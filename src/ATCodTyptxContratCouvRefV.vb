@@ -1,0 +1,19 @@
+Option Strict Off
+Option Explicit On
+
+'''<remarks/>
+<System.Xml.Serialization.XmlTypeAttribute(Namespace:="http://www.minefi.gouv.fr/cp/demat/docbudgetaire")> _
+Public Enum ATCodTyptxContratCouvRefV
+
+    '''<remarks/>
+    F
+
+    '''<remarks/>
+    V
+
+    '''<remarks/>
+    R
+
+    '''<remarks/>
+    C
+End Enum

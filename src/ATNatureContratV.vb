@@ -1,0 +1,16 @@
+Option Strict Off
+Option Explicit On
+
+'''<remarks/>
+<System.Xml.Serialization.XmlTypeAttribute(Namespace:="http://www.minefi.gouv.fr/cp/demat/docbudgetaire")> _
+Public Enum ATNatureContratV
+
+    '''<remarks/>
+    CDD
+
+    '''<remarks/>
+    CDI
+
+    '''<remarks/>
+    A
+End Enum
