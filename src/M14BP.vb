@@ -635,9 +635,10 @@ Module M14BP
 
         Dim Emprunt As New TEmprunt
         Emprunt.CodTypEmpr = New ATCodTypEmprunt
-        ' Type codes below 2 are shifted down by one, and codes of 2 and above are shifted down by
-        ' three. For example, "1" gives 0, "4" gives 1 and "5" gives 2.
-        If CInt(element(19)) < 2 Then
+        ' Type codes below 3 are shifted down by one, and codes of 3 and above are shifted down by
+        ' three, so that each code gets its own member: "1" gives Item01, "2" gives Item02, "5"
+        ' gives Item05 and "10" gives Item10. Code "4" also gives Item02.
+        If CInt(element(19)) < 3 Then
             Emprunt.CodTypEmpr.V = [Enum].Parse(GetType(ATCodTypEmpruntV), Str(CInt(element(19) - 1)))
         Else
             Emprunt.CodTypEmpr.V = [Enum].Parse(GetType(ATCodTypEmpruntV), Str(CInt(element(19) - 3)))
