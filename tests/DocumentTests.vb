@@ -1,0 +1,31 @@
+Imports System.IO
+
+''' <summary>
+''' Job 23: the ModUtile writers and readers.
+''' </summary>
+Public Class DocumentTests
+
+    <Fact>
+    Public Sub Job23_DocumentsAreWrittenInLatin1AndReadBackWithTheirValues()
+        Const Label As String = "Régie de l'eau à Sète"
+        Dim folder As String = NewFolder()
+        Dim document As New TDocumentBudgetaire With {
+            .VersionSchema = New Base_Version With {.V = "78"},
+            .EnTeteDocBudgetaire = New TEnTeteDocBudgetaire With {.LibelleColl = New Base_Texte100 With {.V = Label}}}
+        Dim writers As New Dictionary(Of String, Action(Of String, Object)) From {
+            {"SerializeObject", AddressOf ModUtile.SerializeObject},
+            {"SerializeObjectUtf8", AddressOf ModUtile.SerializeObjectUtf8},
+            {"SerializeObjectUtf8AndReplace", AddressOf ModUtile.SerializeObjectUtf8AndReplace}}
+        For Each writer In writers
+            Dim file As String = folder & writer.Key & ".xml"
+            writer.Value.Invoke(file, document)
+            Assert.Contains(CByte(&HE9), IO.File.ReadAllBytes(file))
+            Dim back As TDocumentBudgetaire = ModUtile.DeSerializeObject(file, GetType(TDocumentBudgetaire))
+            Assert.Equal(Label, back.EnTeteDocBudgetaire.LibelleColl.V)
+            Assert.Equal("78", back.VersionSchema.V)
+        Next
+        Dim text As String = IO.File.ReadAllText(folder & "SerializeObject.xml", System.Text.Encoding.GetEncoding(28591))
+        Assert.Equal(Label, CType(ModUtile.DeSerializeStrUtf8(text, GetType(TDocumentBudgetaire)), TDocumentBudgetaire).EnTeteDocBudgetaire.LibelleColl.V)
+        Assert.Equal("78", CType(ModUtile.DeSerializeObjectUtf8(folder & "SerializeObject.xml", GetType(TDocumentBudgetaire)), TDocumentBudgetaire).VersionSchema.V)
+    End Sub
+End Class

@@ -1,0 +1,81 @@
+Imports System.IO
+
+''' <summary>
+''' Puts the throwaway certificate of cert/ (serial 1A2B3C4D, password budget) into the current
+''' user's store, the way the README says.
+''' </summary>
+Public Class TestCertificate
+    Public Const Serial As String = "1A2B3C4D"
+
+    Public Sub New()
+        For Each arguments As String In {"-add -c My budget.cer", "-importKey -c -p budget My budget.pfx"}
+            Dim start As New ProcessStartInfo("certmgr", arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = Path.Combine(Here, "cert")}
+            Using certmgr As Process = Process.Start(start)
+                certmgr.StandardOutput.ReadToEnd()
+                certmgr.WaitForExit()
+                Assert.Equal(0, certmgr.ExitCode)
+            End Using
+        Next
+    End Sub
+End Class
+
+''' <summary>
+''' Jobs 21 and 22: signing a document and checking its signature.
+''' </summary>
+Public Class SignatureTests
+    Implements IClassFixture(Of TestCertificate)
+
+    Private ReadOnly Folder As String = NewFolder()
+
+    ''' <summary>
+    ''' A document whose root carries the Id that the signature covers.
+    ''' </summary>
+    Private Function Unsigned() As String
+        Dim document As New TDocumentBudgetaire With {.VersionSchema = New Base_Version With {.V = "78"}}
+        ModUtile.SerializeObject(Folder & "unsigned.xml", document)
+        File.WriteAllText(Folder & "unsigned.xml", File.ReadAllText(Folder & "unsigned.xml").Replace("<DocumentBudgetaire ", "<DocumentBudgetaire Id=""BUD1"" "))
+        startBud.IdSignature = "BUD1"
+        startBud.Ville = "Paris"
+        startBud.CodPost = "75001"
+        startBud.Role = "Ordonnateur"
+        Return Folder & "unsigned.xml"
+    End Function
+
+    <Fact>
+    Public Sub Job21_SignXmlFileAppendsAnEnvelopedXadesSignatureThatTheDocumentKeeps()
+        Assert.True(Signature.SignXmlFile(Unsigned(), Folder & "signed.xml", TestCertificate.Serial))
+        Dim signed As New Xml.XmlDocument()
+        signed.Load(Folder & "signed.xml")
+        Dim names As New Xml.XmlNamespaceManager(signed.NameTable)
+        names.AddNamespace("ds", "http://www.w3.org/2000/09/xmldsig#")
+        names.AddNamespace("xad", "http://uri.etsi.org/01903/v1.1.1#")
+        Dim sig As Xml.XmlElement = signed.DocumentElement.SelectSingleNode("ds:Signature", names)
+        Assert.Equal("BUD1_SIG_1", sig.GetAttribute("Id"))
+        Assert.Equal({"#BUD1", "#BUD1_SIG_1_SP"}, sig.SelectNodes("ds:SignedInfo/ds:Reference/@URI", names).Cast(Of Xml.XmlNode)().Select(Function(n) n.Value))
+        Assert.Equal("http://www.w3.org/2000/09/xmldsig#enveloped-signature", sig.SelectSingleNode("ds:SignedInfo/ds:Reference/ds:Transforms/ds:Transform/@Algorithm", names).Value)
+        Dim place As Xml.XmlNode = sig.SelectSingleNode("ds:Object/xad:QualifyingProperties/xad:SignedProperties/xad:SignedSignatureProperties", names)
+        Assert.Equal("Paris", place.SelectSingleNode("xad:SignatureProductionPlace/xad:City", names).InnerText)
+        Assert.Equal("Ordonnateur", place.SelectSingleNode("xad:SignerRole/xad:ClaimedRoles/xad:ClaimedRole", names).InnerText)
+        Assert.Equal(CStr(&H1A2B3C4D), place.SelectSingleNode("xad:SigningCertificate/xad:Cert/xad:IssuerSerial/ds:X509SerialNumber", names).InnerText)
+        Dim back As TDocumentBudgetaire = ModUtile.DeSerializeObject(Folder & "signed.xml", GetType(TDocumentBudgetaire))
+        Assert.Equal("BUD1_SIG_1", back.Signature.AnyAttr.Single().Value)
+        Assert.Equal({"SignedInfo", "SignatureValue", "KeyInfo", "Object"}, back.Signature.Any.Select(Function(n) n.LocalName))
+    End Sub
+
+    <Fact>
+    Public Sub Job22_VerifyXmlFileHoldsForAnIntactFileOnly()
+        Signature.SignXmlFile(Unsigned(), Folder & "signed.xml", TestCertificate.Serial)
+        Assert.True(Signature.VerifyXmlFile(Folder & "signed.xml", TestCertificate.Serial))
+        File.WriteAllText(Folder & "changed.xml", File.ReadAllText(Folder & "signed.xml").Replace("V=""78""", "V=""79"""))
+        Assert.False(Signature.VerifyXmlFile(Folder & "changed.xml", TestCertificate.Serial))
+        Dim verified As Boolean = True
+        Assert.Equal({"Le certificat est introuvable "}, Answering(Sub() verified = Signature.VerifyXmlFile(Folder & "signed.xml", "0BADCAFE")))
+        Assert.False(verified)
+    End Sub
+
+    <Fact>
+    Public Sub GetCertificateBySubjectMatchesTheSerialCaseSensitively()
+        Assert.Equal(TestCertificate.Serial, Signature.GetCertificateBySubject(TestCertificate.Serial).GetSerialNumberString())
+        Assert.Null(Signature.GetCertificateBySubject("1a2b3c4d"))
+    End Sub
+End Class
