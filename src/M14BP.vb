@@ -849,7 +849,7 @@ Module M14BP
         End If
 
         Tresor.LibOrgaPret = New Base_Texte100
-        Tresor.LibOrgaPret.V = element(8)
+        Tresor.LibOrgaPret.V = element(9)
 
         If Val(element(2)) <> 0 Then
             Tresor.DtDec = New Base_Date
@@ -1080,13 +1080,9 @@ Module M14BP
             Provision.MtTotalProvAConstit.V = element(6)
 
         End If
-        Provision.MtProvConstit_01_01_N = New Base_Montant
-        Provision.MtProvConstit_01_01_N.V = element(6)
 
         Provision.MtProvRepr = New Base_Montant
         Provision.MtProvRepr.V = element(4)
-        Provision.MtTotalProvAConstit = New Base_Montant
-        Provision.MtTotalProvAConstit.V = element(4)
 
         Provision.LibObjProv = New Base_Texte100
         Provision.LibObjProv.V = element(7)

@@ -120,6 +120,13 @@ Public Class GenerationTests
         Assert.Equal(ATCodTypProvV.S, A1.DATA_PROVISION(1).CodTypProv.V)
         Assert.Equal(ATCodTypTabProvV.L, A1.DATA_PROVISION(2).CodTypTabProv.V)
         Assert.Equal(140201.51D, A1.DATA_PROVISION(2).MtProvExer.V)
+        ' A5's field 6 is the opening balance up to type 2 and for DMs, the total to constitute
+        ' for types 3 and 4; field 4 is the reversal.
+        Assert.Equal(140601.51D, A1.DATA_PROVISION(2).MtProvConstit_01_01_N.V)
+        Assert.Null(A1.DATA_PROVISION(2).MtTotalProvAConstit)
+        Assert.Equal(140601.51D, A3.DATA_PROVISION(2).MtTotalProvAConstit.V)
+        Assert.Null(A3.DATA_PROVISION(2).MtProvConstit_01_01_N)
+        Assert.Equal(140401.51D, A3.DATA_PROVISION(2).MtProvRepr.V)
     End Sub
 
     <Fact>
