@@ -90,6 +90,7 @@ Public Class Budget
         Annuler.Visible = False
 
         Call TrfBudget()
+        FileClose(startBud.NoFich)
         Application.DoEvents()
         ' The form closes even when TrfBudget returns early on an empty line and writes no file.
         startBud.BudgetDem.Close()
@@ -1588,8 +1589,11 @@ Public Class Budget
 
         Loop
 
-        ' The output path is fixed, so each run targets the same file.
-        ModUtile.SerializeObjectUtf8AndReplace("C:\tmp\Budget.xml", DocBudgetaire)
+        ' The output path is fixed, so each run targets the same file. A failed write has shown
+        ' its own message.
+        If ModUtile.SerializeObjectUtf8AndReplace("C:\tmp\Budget.xml", DocBudgetaire) = False Then
+            Exit Sub
+        End If
         ' The message appears only for interactive runs.
         If print = False Then
             MsgBox("Fichier généré . Mémorisé dans C:\tmp\Budget.xml")

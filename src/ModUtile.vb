@@ -25,19 +25,22 @@ Module ModUtile
 
         'Create streamwriter to write the xml file
         Dim objWriter As New StreamWriter(filename, False, System.Text.Encoding.GetEncoding(28591))
-        'serialize the object to the xml file
-        objSerializer.Serialize(objWriter, aObject)
-
-        'close the writer
-        objWriter.Close()
+        Try
+            'serialize the object to the xml file
+            objSerializer.Serialize(objWriter, aObject)
+        Finally
+            'close the writer
+            objWriter.Close()
+        End Try
 
     End Sub
     ''' <summary>
     ''' Serializes into a string first, because a StringWriter always declares utf-16. The
-    ''' declaration is then relabelled before the text is saved in ISO-8859-1.
+    ''' declaration is then relabelled before the text is saved in ISO-8859-1. False when the
+    ''' object cannot be serialized: the message is shown and no file is written.
     ''' </summary>
-    Public Sub SerializeObjectUtf8AndReplace(ByVal filename As String, _
-       ByVal aObject As Object)
+    Public Function SerializeObjectUtf8AndReplace(ByVal filename As String, _
+       ByVal aObject As Object) As Boolean
 
         Dim objXmlStr As String
 
@@ -56,9 +59,9 @@ Module ModUtile
 
             System.Windows.Forms.Application.DoEvents()
         Catch ex As Exception
-            ' On a serialization error only the message is shown. Whatever text was produced so
-            ' far is still written to the file below.
+            ' On a serialization error the message is shown and nothing is written.
             MessageBox.Show(ex.Message)
+            Return False
         End Try
 
 
@@ -67,22 +70,23 @@ Module ModUtile
         ' The declaration must name the encoding the writer below actually uses. Otherwise a
         ' reader decodes the Latin-1 bytes as UTF-16.
         objXmlStr = objXmlStr.Replace("utf-16", "ISO-8859-1")
-        objXmlStr = objXmlStr.Replace("&quot;", Chr(34))
 
         ' Code page 28591 holds only Latin-1. Characters outside it are written as question marks
         ' by the default encoder fallback.
         Dim objWriter As New StreamWriter(filename, False, myEncodingMS28591)
         objWriter.Write(objXmlStr)
         objWriter.Close()
+        Return True
 
-    End Sub
+    End Function
 
     ''' <summary>
     ''' The file is written in ISO-8859-1 (code page 28591). The serializer takes the encoding named
-    ''' in the declaration from this writer.
+    ''' in the declaration from this writer. False when the object cannot be serialized: the
+    ''' message is shown and no file is left.
     ''' </summary>
-    Public Sub SerializeObjectUtf8(ByVal filename As String, _
-       ByVal aObject As Object)
+    Public Function SerializeObjectUtf8(ByVal filename As String, _
+       ByVal aObject As Object) As Boolean
 
         'Create instance of xml serializer
         Dim objSerializer As New XmlSerializer(aObject.GetType)
@@ -108,7 +112,7 @@ Module ModUtile
             xmlns.Add("buda", "http://www.minefi.gouv.fr/cp/helios/pes/budget/r0/aller")
             xmlns.Add("cm", "http://www.minefi.gouv.fr/cp/helios/pes/commun")
             xmlns.Add("depa", "http://www.minefi.gouv.fr/cp/helios/pes/depense/r0/aller")
-            xmlns.Add("ds", "http://www.w3.org/2000/09/xmldsig#""Id= " + IdSignature)
+            xmlns.Add("ds", "http://www.w3.org/2000/09/xmldsig#")
             xmlns.Add("empa", "http://www.minefi.gouv.fr/cp/helios/pes/emprunt/r0/aller")
             xmlns.Add("mara", "http://www.minefi.gouv.fr/cp/helios/pes/marche/r0/aller")
             xmlns.Add("reca", "http://www.minefi.gouv.fr/cp/helios/pes/recette/r0/aller")
@@ -121,15 +125,18 @@ Module ModUtile
             objSerializer.Serialize(objWriter, aObject, xmlns)
 
         Catch ex As Exception
-            ' On failure only a message box appears. The writer is still closed, which leaves an
-            ' empty or partial file at filename.
+            ' On failure a message box appears, and the partial file is removed.
             MsgBox(ex.Message)
+            objWriter.Close()
+            File.Delete(filename)
+            Return False
         End Try
 
         'close the writer
         objWriter.Close()
+        Return True
 
-    End Sub
+    End Function
 
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
     'Fonction génerique qui deserialise un xml en Budget ou objet construit par Budget
@@ -167,10 +174,12 @@ Module ModUtile
         Dim objReader As New StreamReader(filename, System.Text.Encoding.UTF8)
 
         Dim objObject As Object
-        objObject = objSerializer.Deserialize(objReader)
-
-        'close the reader
-        objReader.Close()
+        Try
+            objObject = objSerializer.Deserialize(objReader)
+        Finally
+            'close the reader
+            objReader.Close()
+        End Try
         Return objObject
 
     End Function
@@ -194,10 +203,12 @@ Module ModUtile
         ' Pairs with SerializeObject and the other Latin-1 writers: both sides use code page
         ' 28591, so accented characters round-trip.
         Dim objObject As Object
-        objObject = objSerializer.Deserialize(objReader)
-
-        'close the reader
-        objReader.Close()
+        Try
+            objObject = objSerializer.Deserialize(objReader)
+        Finally
+            'close the reader
+            objReader.Close()
+        End Try
         Return objObject
 
     End Function

@@ -7,7 +7,7 @@ Public Class DocumentTests
 
     <Fact>
     Public Sub Job23_DocumentsAreWrittenInLatin1AndReadBackWithTheirValues()
-        Const Label As String = "Régie de l'eau à Sète"
+        Const Label As String = "Régie ""de l'eau"" à Sète"
         Dim folder As String = NewFolder()
         Dim document As New TDocumentBudgetaire With {
             .VersionSchema = New Base_Version With {.V = "78"},
@@ -27,5 +27,13 @@ Public Class DocumentTests
         Dim text As String = IO.File.ReadAllText(folder & "SerializeObject.xml", System.Text.Encoding.GetEncoding(28591))
         Assert.Equal(Label, CType(ModUtile.DeSerializeStrUtf8(text, GetType(TDocumentBudgetaire)), TDocumentBudgetaire).EnTeteDocBudgetaire.LibelleColl.V)
         Assert.Equal("78", CType(ModUtile.DeSerializeObjectUtf8(folder & "SerializeObject.xml", GetType(TDocumentBudgetaire)), TDocumentBudgetaire).VersionSchema.V)
+        ' A document that cannot be written gives False, its one message and no file.
+        Dim wrong As New TDocumentBudgetaire With {.Budget = New TBudget With {.BlocBudget = New TBlocBudget With {.NatDec = New TNatDec With {.V = CType(99, TNatDecV)}}}}
+        For Each writer In New Func(Of String, Object, Boolean)() {AddressOf ModUtile.SerializeObjectUtf8, AddressOf ModUtile.SerializeObjectUtf8AndReplace}
+            Dim written As Boolean = True
+            Assert.Single(Answering(Sub() written = writer(folder & "wrong.xml", wrong)))
+            Assert.False(written)
+            Assert.False(IO.File.Exists(folder & "wrong.xml"))
+        Next
     End Sub
 End Class

@@ -46,6 +46,14 @@ Public Class FormTests
         Assert.Equal("Commune de Verif", document.EnTeteDocBudgetaire.LibelleColl.V)
         Assert.Equal(8, document.Budget.LigneBudget.Length)
         Assert.Contains("encoding=""ISO-8859-1""", IO.File.ReadAllLines(run.Folder & "C:\tmp\Budget.xml")(0))
+        ' A lender type outside its table (01 to 03) cannot be written: the error alone is shown.
+        Dim lines As String() = Attended()
+        Dim loan As Integer = Array.FindIndex(lines, Function(l) l.StartsWith("A2_1|"))
+        lines(loan) = WithField(lines(loan), 1, "4")
+        Dim failed = ShowForm(lines, Sub(form) form.Valider.PerformClick())
+        Assert.DoesNotContain("Fichier généré . Mémorisé dans C:\tmp\Budget.xml", failed.Messages)
+        Assert.Single(failed.Messages)
+        Assert.False(failed.WroteDocument)
     End Sub
 
     <Fact>
