@@ -56,6 +56,7 @@ Module Signature
         ' With no resolver, external DTDs and entities named in the input are not fetched.
         lecteur.XmlResolver = Nothing
         doc.Load(lecteur)
+        lecteur.Close()
 
         ' Créer un objet SignedXml
         Dim xmlSigne As New MonSignedXml(doc)
@@ -132,10 +133,10 @@ Module Signature
             'Calcule de la signature
             xmlSigne.ComputeSignature()
         Catch ex As Exception
-            ' A failed computation only shows a message. The code below still appends the
-            ' signature element and writes the file.
+            ' A failed computation shows its message, writes no file and returns False.
             MsgBox(ex.Message)
-
+            SignXmlFile = False
+            Exit Function
         End Try
         '-------------------------------------------------------------------------------
 
@@ -199,12 +200,15 @@ Module Signature
 
         ' After signing, ds:Object is part of the document, so the base Id lookup reaches
         ' SignedProperties. Only the first element whose qualified name is Signature is checked,
-        ' and LoadXml throws when there is none. Passing True to CheckSignature checks the
+        ' and a file without one is not verified. Passing True to CheckSignature checks the
         ' signature only, not the certificate chain.
         Dim xmlSigne As New SignedXml(document)
 
         ' Find the "Signature" node and create a new XmlNodeList object.
         Dim nodeList As XmlNodeList = document.GetElementsByTagName("Signature")
+        If nodeList.Count = 0 Then
+            Return False
+        End If
         ' Load the first  element into the SignedXml object.
         xmlSigne.LoadXml(CType(nodeList(0), XmlElement))
 
@@ -300,9 +304,9 @@ Module Signature
 
         Dim xadesQualifyingProperties As XmlElement = xmlDoc.CreateElement("xad", "QualifyingProperties", xadesUrl)
         Dim Target As XmlNode = xadesQualifyingProperties.Attributes.Append(xmlDoc.CreateAttribute("Target"))
-        ' Written without a leading #. For IdSignature "BUD1" the Target is "BUD1_SIG_1", the
+        ' A same-document reference. For IdSignature "BUD1" the Target is "#BUD1_SIG_1", the
         ' Signature Id set in SignXmlFile.
-        xadesQualifyingProperties.SetAttribute("Target", startBud.IdSignature & "_SIG_1")
+        xadesQualifyingProperties.SetAttribute("Target", "#" & startBud.IdSignature & "_SIG_1")
 
         ' Create the Signed Properties:
         '---------------------------------------------------------------------------------------------------------------------------------
@@ -316,7 +320,7 @@ Module Signature
         ' Here is the Signature Time Stamp stuff
 
         Dim xadesSigningTime As XmlElement = xmlDoc.CreateElement("xad", "SigningTime", xadesUrl)
-        xadesSigningTime.InnerText = DateTime.Now.ToString("yyyy-MM-ddTHH:mm:ssZ")
+        xadesSigningTime.InnerText = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ssZ")
         '
         ' Here is the Signing certificate information (ideally the full cert chain)
         Dim xadesSigningCertificate As XmlElement = xmlDoc.CreateElement("xad", "SigningCertificate", xadesUrl)
@@ -346,10 +350,9 @@ Module Signature
         xadesIssuerSerial.AppendChild(ds)
         ' certificate serial numbers are handled as decimal integers
         ds = xmlDoc.CreateElement("ds", "X509SerialNumber", "http://www.w3.org/2000/09/xmldsig#")
-        ' Reads the hexadecimal serial into a 32-bit Integer; "01A2" gives 418. Values from
-        ' 80000000 up come out negative, and more than eight significant hex digits throw an
-        ' OverflowException. That exception leaves SignXmlFile, since this runs outside its Try.
-        Dim xadesSerialNumber As Integer = Integer.Parse(certificat.SerialNumber, System.Globalization.NumberStyles.AllowHexSpecifier)
+        ' Reads the hexadecimal serial, of any length, as a positive integer; "01A2" gives 418.
+        ' The leading "0" keeps a first digit from 8 up from reading as a sign.
+        Dim xadesSerialNumber As System.Numerics.BigInteger = System.Numerics.BigInteger.Parse("0" & certificat.SerialNumber, System.Globalization.NumberStyles.AllowHexSpecifier)
         ds.InnerText = xadesSerialNumber.ToString
         xadesIssuerSerial.AppendChild(ds)
 

@@ -1,11 +1,11 @@
 Imports System.IO
 
 ''' <summary>
-''' Puts the throwaway certificate of cert/ (serial 1A2B3C4D, password budget) into the current
-''' user's store, the way the README says.
+''' Puts the throwaway certificate of cert/ (serial 1A2B3C4D5E6F708192A3B4C5, password budget) into
+''' the current user's store, the way the README says.
 ''' </summary>
 Public Class TestCertificate
-    Public Const Serial As String = "1A2B3C4D"
+    Public Const Serial As String = "1A2B3C4D5E6F708192A3B4C5"
 
     Public Sub New()
         For Each arguments As String In {"-add -c My budget.cer", "-importKey -c -p budget My budget.pfx"}
@@ -43,7 +43,17 @@ Public Class SignatureTests
 
     <Fact>
     Public Sub Job21_SignXmlFileAppendsAnEnvelopedXadesSignatureThatTheDocumentKeeps()
-        Assert.True(Signature.SignXmlFile(Unsigned(), Folder & "signed.xml", TestCertificate.Serial))
+        ' The signing time is written in UTC, whatever the zone of the machine.
+        Dim zone As String = Environment.GetEnvironmentVariable("TZ")
+        Dim signedAt As Date = Date.UtcNow
+        Environment.SetEnvironmentVariable("TZ", "Europe/Paris")
+        TimeZoneInfo.ClearCachedData()
+        Try
+            Assert.True(Signature.SignXmlFile(Unsigned(), Folder & "signed.xml", TestCertificate.Serial))
+        Finally
+            Environment.SetEnvironmentVariable("TZ", zone)
+            TimeZoneInfo.ClearCachedData()
+        End Try
         Dim signed As New Xml.XmlDocument()
         signed.Load(Folder & "signed.xml")
         Dim names As New Xml.XmlNamespaceManager(signed.NameTable)
@@ -53,13 +63,24 @@ Public Class SignatureTests
         Assert.Equal("BUD1_SIG_1", sig.GetAttribute("Id"))
         Assert.Equal({"#BUD1", "#BUD1_SIG_1_SP"}, sig.SelectNodes("ds:SignedInfo/ds:Reference/@URI", names).Cast(Of Xml.XmlNode)().Select(Function(n) n.Value))
         Assert.Equal("http://www.w3.org/2000/09/xmldsig#enveloped-signature", sig.SelectSingleNode("ds:SignedInfo/ds:Reference/ds:Transforms/ds:Transform/@Algorithm", names).Value)
+        Assert.Equal("#BUD1_SIG_1", sig.SelectSingleNode("ds:Object/xad:QualifyingProperties/@Target", names).Value)
         Dim place As Xml.XmlNode = sig.SelectSingleNode("ds:Object/xad:QualifyingProperties/xad:SignedProperties/xad:SignedSignatureProperties", names)
+        Dim signingTime As Date = Date.Parse(place.SelectSingleNode("xad:SigningTime", names).InnerText, Nothing, Globalization.DateTimeStyles.AdjustToUniversal)
+        Assert.InRange(signingTime, signedAt.AddSeconds(-1), Date.UtcNow)
         Assert.Equal("Paris", place.SelectSingleNode("xad:SignatureProductionPlace/xad:City", names).InnerText)
         Assert.Equal("Ordonnateur", place.SelectSingleNode("xad:SignerRole/xad:ClaimedRoles/xad:ClaimedRole", names).InnerText)
-        Assert.Equal(CStr(&H1A2B3C4D), place.SelectSingleNode("xad:SigningCertificate/xad:Cert/xad:IssuerSerial/ds:X509SerialNumber", names).InnerText)
+        Assert.Equal("8098878834791447959498372293", place.SelectSingleNode("xad:SigningCertificate/xad:Cert/xad:IssuerSerial/ds:X509SerialNumber", names).InnerText)
         Dim back As TDocumentBudgetaire = ModUtile.DeSerializeObject(Folder & "signed.xml", GetType(TDocumentBudgetaire))
         Assert.Equal("BUD1_SIG_1", back.Signature.AnyAttr.Single().Value)
         Assert.Equal({"SignedInfo", "SignatureValue", "KeyInfo", "Object"}, back.Signature.Any.Select(Function(n) n.LocalName))
+        ' A signature that cannot be computed, here over an Id that the document lacks, gives
+        ' its message, False and no file.
+        Dim document As String = Unsigned()
+        startBud.IdSignature = "BUD2"
+        Dim signedAgain As Boolean = True
+        Assert.Single(Answering(Sub() signedAgain = Signature.SignXmlFile(document, Folder & "again.xml", TestCertificate.Serial)))
+        Assert.False(signedAgain)
+        Assert.False(File.Exists(Folder & "again.xml"))
     End Sub
 
     <Fact>
@@ -76,6 +97,6 @@ Public Class SignatureTests
     <Fact>
     Public Sub GetCertificateBySubjectMatchesTheSerialCaseSensitively()
         Assert.Equal(TestCertificate.Serial, Signature.GetCertificateBySubject(TestCertificate.Serial).GetSerialNumberString())
-        Assert.Null(Signature.GetCertificateBySubject("1a2b3c4d"))
+        Assert.Null(Signature.GetCertificateBySubject(TestCertificate.Serial.ToLower()))
     End Sub
 End Class
