@@ -332,7 +332,7 @@ Module M14BP
     End Function
 
     ''' <summary>
-    ''' Loan row with a fixed loan type of value 1. The lender type in element(1) is one-based: "4"
+    ''' Loan row with the fixed loan type Item02. The lender type in element(1) is one-based: "4"
     ''' maps to value 3.
     ''' </summary>
     Public Function A2_1()
@@ -340,7 +340,7 @@ Module M14BP
         Dim Emprunt As New TEmprunt
 
         Emprunt.CodTypEmpr = New ATCodTypEmprunt
-        Emprunt.CodTypEmpr.V = [Enum].Parse(GetType(ATCodTypEmpruntV), Str(1))
+        Emprunt.CodTypEmpr.V = ATCodTypEmpruntV.Item02
         Emprunt.CodTypPreteur = New ATCodTypPreteur
         Emprunt.CodTypPreteur.V = [Enum].Parse(GetType(ATCodTypPreteurV), Str(CInt(element(1) - 1)))
 
@@ -388,14 +388,14 @@ Module M14BP
         Return Dette
     End Function
     ''' <summary>
-    ''' Loan row with a fixed type of value 0. Interest comes from element(13) and the structure
+    ''' Loan row with the fixed loan type Item01. Interest comes from element(13) and the structure
     ''' from element(16), parsed by member name.
     ''' </summary>
     Public Function A2_3()
 
         Dim Emprunt As New TEmprunt
         Emprunt.CodTypEmpr = New ATCodTypEmprunt
-        Emprunt.CodTypEmpr.V = [Enum].Parse(GetType(ATCodTypEmpruntV), Str(0))
+        Emprunt.CodTypEmpr.V = ATCodTypEmpruntV.Item01
 
         Emprunt.MtEmprOrig = New Base_Montant
         Emprunt.MtEmprOrig.V = element(3)
@@ -464,7 +464,7 @@ Module M14BP
 
         Dim Emprunt As New TEmprunt
         Emprunt.CodTypEmpr = New ATCodTypEmprunt
-        Emprunt.CodTypEmpr.V = [Enum].Parse(GetType(ATCodTypEmpruntV), Str(0))
+        Emprunt.CodTypEmpr.V = ATCodTypEmpruntV.Item01
         Emprunt.CodArticle = New Base_Texte30
         Emprunt.CodArticle.V = element(28)
 
@@ -715,7 +715,7 @@ Module M14BP
 
         Dim Emprunt As New TEmprunt
         Emprunt.CodTypEmpr = New ATCodTypEmprunt
-        Emprunt.CodTypEmpr.V = [Enum].Parse(GetType(ATCodTypEmpruntV), Str(0))
+        Emprunt.CodTypEmpr.V = ATCodTypEmpruntV.Item01
 
         Emprunt.CodTyptxDtVote = New ATCodTyptx
         Emprunt.CodTyptxDtVote.V = [Enum].Parse(GetType(ATCodTyptxV), element(25))
@@ -882,7 +882,7 @@ Module M14BP
 
         Dim Emprunt As New TEmprunt
         Emprunt.CodTypEmpr = New ATCodTypEmprunt
-        Emprunt.CodTypEmpr.V = [Enum].Parse(GetType(ATCodTypEmpruntV), Str(0))
+        Emprunt.CodTypEmpr.V = ATCodTypEmpruntV.Item01
 
         Emprunt.StructureDtVote = New ATStructEmprunt
         Emprunt.StructureDtVote.V = [Enum].Parse(GetType(ATStructEmpruntV), element(1))
@@ -907,7 +907,7 @@ Module M14BP
     Public Function A2_9()
         Dim Emprunt As New TEmprunt
         Emprunt.CodTypEmpr = New ATCodTypEmprunt
-        Emprunt.CodTypEmpr.V = [Enum].Parse(GetType(ATCodTypEmpruntV), Str(0))
+        Emprunt.CodTypEmpr.V = ATCodTypEmpruntV.Item01
 
         Emprunt.CodProfilAmort = New ATCodProfilAmort
         ' element(15) and element(16) each pack two codes: the first character is the amortisation
