@@ -418,14 +418,14 @@ Public Class Budget
             DocBudgetaire.Budget.BlocBudget.NatVote.V = TNatVoteV.FaIa
         End If
         DocBudgetaire.Budget.BlocBudget.OpeEquip = New Base_Booleen
-        DocBudgetaire.Budget.BlocBudget.OpeEquip.V = "False"
+        DocBudgetaire.Budget.BlocBudget.OpeEquip.V = False
         If startBud.elementExe(9) = "O" Then
-            DocBudgetaire.Budget.BlocBudget.OpeEquip.V = "true"
+            DocBudgetaire.Budget.BlocBudget.OpeEquip.V = True
         End If
         DocBudgetaire.Budget.BlocBudget.VoteFormelChap = New Base_Booleen
-        DocBudgetaire.Budget.BlocBudget.VoteFormelChap.V = "false"
+        DocBudgetaire.Budget.BlocBudget.VoteFormelChap.V = False
         If startBud.elementCol(78) = "1" Then
-            DocBudgetaire.Budget.BlocBudget.VoteFormelChap.V = "true"
+            DocBudgetaire.Budget.BlocBudget.VoteFormelChap.V = True
         End If
         DocBudgetaire.Budget.BlocBudget.TypProv = New TTypProv
         DocBudgetaire.Budget.BlocBudget.TypProv.V = TTypProvV.Item1
@@ -1535,7 +1535,6 @@ Public Class Budget
             startBud.BudgetDem.Avancement.Text = startBud.Buffer
             Application.DoEvents()
             DocBudgetaire.Budget.Annexes.DATA_SIGNATURE = New TSignatures
-            DocBudgetaire.Budget.Annexes.DATA_SIGNATURE.SIGNATURE = New TSignature
             ' The signature block comes from the single SIGN line. Its absence leaves
             ' DATA_SIGNATURE unset.
             DocBudgetaire.Budget.Annexes.DATA_SIGNATURE.SIGNATURE = D2Signature()
@@ -1556,7 +1555,6 @@ Public Class Budget
                     End If
                     startBud.BudgetDem.Avancement.Text = startBud.Buffer
                     Application.DoEvents()
-                    DocBudgetaire.Budget.Annexes.DATA_SIGNATAIRE(startBud.Compt) = New TSignataire
                     DocBudgetaire.Budget.Annexes.DATA_SIGNATAIRE(startBud.Compt) = D2Signataire(i)
                 End If
                 ' Compt advances for every field scanned, empty or not, so an entry's index is its
@@ -1583,7 +1581,6 @@ Public Class Budget
             Else
                 ReDim Preserve DocBudgetaire.Budget.Annexes.DATA_SOMMAIRE(startBud.Compt)
             End If
-            DocBudgetaire.Budget.Annexes.DATA_SOMMAIRE(startBud.Compt) = New TLigneSommaire
             DocBudgetaire.Budget.Annexes.DATA_SOMMAIRE(startBud.Compt) = Sommaire()
             startBud.Compt = startBud.Compt + 1
 

@@ -35,9 +35,7 @@ Module M14BP
         Dim LignePlanC As New TLigneBudget
 
         Dim x As Integer
-        Dim y As Integer
 
-        y = 0
         x = 0
 
         '=== Code de nature
@@ -221,7 +219,6 @@ Module M14BP
             CaracSup1.Code = "TypOpe"
             CaracSup1.V = element(28)
             ReDim LignePlanC.CaracSup(0)
-            LignePlanC.CaracSup(0) = New TCarac_Sup
             LignePlanC.CaracSup(0) = CaracSup1
 
             LignePlanC.LibCpte = New Base_Texte100
@@ -232,17 +229,15 @@ Module M14BP
                 ' The amount is compared as text. Only the exact string "0,00" is skipped, so "0"
                 ' or "0.00" would still add a MtOpeCumul entry.
                 If Trim(element(31)) <> "0,00" Then
-                    ' x is the next free slot and y the upper bound passed to ReDim Preserve. Both
-                    ' start at zero and always move together, so each ReDim grows MtSup by one
+                    ' x is the next free slot, and each ReDim Preserve grows MtSup by that one
                     ' slot and keeps the earlier entries. For example, a cumulative operation
                     ' amount followed by the two ICNE amounts fills slots 0, 1 and 2.
-                    ReDim Preserve LignePlanC.MtSup(y)
+                    ReDim Preserve LignePlanC.MtSup(x)
                     LignePlanC.MtSup(x) = New TMontant_Sup
                     LignePlanC.MtSup(x).Code = "MtOpeCumul"
                     LignePlanC.MtSup(x).V = Trim(element(31))
                     LignePlanC.MtSup(x).VSpecified = True
                     x = x + 1
-                    y = y + 1
                 End If
 
             End If
@@ -250,13 +245,12 @@ Module M14BP
 
             If element(28) = "2" Then
                 If Trim(element(10)) <> "0,00" Then
-                    ReDim Preserve LignePlanC.MtSup(y)
+                    ReDim Preserve LignePlanC.MtSup(x)
                     LignePlanC.MtSup(x) = New TMontant_Sup
                     LignePlanC.MtSup(x).Code = "MtOpeInfo"
                     LignePlanC.MtSup(x).V = Trim(element(10))
                     LignePlanC.MtSup(x).VSpecified = True
                     x = x + 1
-                    y = y + 1
                 End If
             End If
 
@@ -267,7 +261,6 @@ Module M14BP
             CaracSup1.Code = "TypOpe"
             CaracSup1.V = "2"
             ReDim LignePlanC.CaracSup(0)
-            LignePlanC.CaracSup(0) = New TCarac_Sup
             LignePlanC.CaracSup(0) = CaracSup1
 
 
@@ -278,21 +271,19 @@ Module M14BP
         ' operation amount already in MtSup.
         If (Mid(Trim(element(2)), 1, 5) = "66112") Then
 
-            ReDim Preserve LignePlanC.MtSup(y)
+            ReDim Preserve LignePlanC.MtSup(x)
             LignePlanC.MtSup(x) = New TMontant_Sup
             LignePlanC.MtSup(x).Code = "ICNE"
             LignePlanC.MtSup(x).V = elementExe(13)
             LignePlanC.MtSup(x).VSpecified = True
             x = x + 1
-            y = y + 1
 
-            ReDim Preserve LignePlanC.MtSup(y)
+            ReDim Preserve LignePlanC.MtSup(x)
             LignePlanC.MtSup(x) = New TMontant_Sup
             LignePlanC.MtSup(x).Code = "ICNEPrec"
             LignePlanC.MtSup(x).V = elementExe(14)
             LignePlanC.MtSup(x).VSpecified = True
             x = x + 1
-            y = y + 1
 
         End If
 
@@ -2077,9 +2068,9 @@ Module M14BP
 
         Perso.TempsComplet = New Base_Booleen
         ' This table covers full-time permanent posts, counted from element(3).
-        Perso.TempsComplet.V = "True"
+        Perso.TempsComplet.V = True
         Perso.Permanent = New Base_Booleen
-        Perso.Permanent.V = "True"
+        Perso.Permanent.V = True
         '=== secteurs d'activité
         If element(9) = "OTR" Then
             element(9) = "X"
@@ -2109,9 +2100,9 @@ Module M14BP
 
         Perso.TempsComplet = New Base_Booleen
         ' Part-time permanent posts, counted from element(4) instead of element(3).
-        Perso.TempsComplet.V = "false"
+        Perso.TempsComplet.V = False
         Perso.Permanent = New Base_Booleen
-        Perso.Permanent.V = "True"
+        Perso.Permanent.V = True
         '=== secteurs d'activité
         If element(9) = "OTR" Then
             element(9) = "X"
@@ -2180,9 +2171,9 @@ Module M14BP
         Perso.Permanent = New Base_Booleen
         ' Only "V" marks the agent as permanent.
         If element(1) = "V" Then
-            Perso.Permanent.V = "True"
+            Perso.Permanent.V = True
         Else
-            Perso.Permanent.V = "false"
+            Perso.Permanent.V = False
         End If
 
         Perso.EmploiGradeAgent = New Base_Texte100

@@ -92,7 +92,6 @@ Module ModUtile
         Dim objSerializer As New XmlSerializer(aObject.GetType)
 
 
-        Dim myUTF8Encoding As New UTF8Encoding(False)
         Dim myEncodingMS28591 As Encoding = Encoding.GetEncoding("ISO-8859-1")
 
         'Create streamwriter to write the xml file

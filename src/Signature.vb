@@ -118,11 +118,9 @@ Module Signature
         xmlSigne.KeyInfo = infoCle
 
         ' Définir la signature
-        ' Create a data object to hold the file to sign.
-        Dim objetDonnees As New DataObject()
         ' CreateDataObject reads certificat, Ville, CodPost and Role. It must therefore run after
         ' the certificate lookup above.
-        objetDonnees = CreateDataObject()
+        Dim objetDonnees As DataObject = CreateDataObject()
         objetDonnees.Id = "objectID"
 
         ' Add the data object to the signature.
@@ -303,7 +301,6 @@ Module Signature
 
 
         Dim xadesQualifyingProperties As XmlElement = xmlDoc.CreateElement("xad", "QualifyingProperties", xadesUrl)
-        Dim Target As XmlNode = xadesQualifyingProperties.Attributes.Append(xmlDoc.CreateAttribute("Target"))
         ' A same-document reference. For IdSignature "BUD1" the Target is "#BUD1_SIG_1", the
         ' Signature Id set in SignXmlFile.
         xadesQualifyingProperties.SetAttribute("Target", "#" & startBud.IdSignature & "_SIG_1")
@@ -311,7 +308,6 @@ Module Signature
         ' Create the Signed Properties:
         '---------------------------------------------------------------------------------------------------------------------------------
         Dim xadesSignedProperties As XmlElement = xmlDoc.CreateElement("xad", "SignedProperties", xadesUrl)
-        Dim Id As XmlNode = xadesSignedProperties.Attributes.Append(xmlDoc.CreateAttribute("Id"))
         ' Must equal the second reference URI in SignXmlFile without the #. Otherwise computing
         ' the signature cannot resolve it.
         xadesSignedProperties.SetAttribute("Id", startBud.IdSignature & "_SIG_1_SP")
