@@ -8,7 +8,7 @@ Public Class Budget
     ''' This is True only when the parameter line asks for an unattended run. It then suppresses the
     ''' final message box.
     ''' </summary>
-    Public print As Boolean = False
+    Public ModeAutomatique As Boolean = False
 
     ''' <summary>
     ''' This opens BudgetDem and reads only the parameter line. The remaining lines are left for
@@ -61,7 +61,7 @@ Public Class Budget
         ' Unattended mode: the XML is generated straight from Load, and the closing message box is
         ' suppressed. A type 5 run with no DM number still stops on the "numéro de DM" message.
         If startBud.elementPar(5) = 1 Then
-            print = True
+            ModeAutomatique = True
             Call Valider_Click(sender, e)
 
         End If
@@ -644,25 +644,25 @@ Public Class Budget
         startBud.Compt = 0
 
         Do While startBud.element(0) = "BUD"
-            Dim data01 As Boolean = False
+            Dim LigneRetenue As Boolean = False
 
             ' A BUD line is kept only if one of the amount fields for the current decision type is
             ' not "0,00". The fields checked differ by type, and types outside 1 to 6 keep no
             ' line. The test is on text, so "0" or "0.00" count as non-zero.
             If startBud.elementPar(3) = "1" And (Trim(startBud.element(23)) <> "0,00" Or Trim(startBud.element(10)) <> "0,00" Or Trim(startBud.element(13)) <> "0,00" Or Trim(startBud.element(22)) <> "0,00") Then
-                data01 = True
+                LigneRetenue = True
             End If
             If startBud.elementPar(3) = "2" And (Trim(startBud.element(11)) <> "0,00" Or Trim(startBud.element(21)) <> "0,00" Or Trim(startBud.element(10)) <> "0,00" Or Trim(startBud.element(13)) <> "0,00" Or Trim(startBud.element(22)) <> "0,00") Then
-                data01 = True
+                LigneRetenue = True
             End If
             If (startBud.elementPar(3) = "3" Or startBud.elementPar(3) = "4") And (Trim(startBud.element(20)) <> "0,00" Or Trim(startBud.element(5)) <> "0,00" Or Trim(startBud.element(23)) <> "0,00" Or Trim(startBud.element(13)) <> "0,00" Or Trim(startBud.element(24)) <> "0,00") Then
-                data01 = True
+                LigneRetenue = True
             End If
             If (startBud.elementPar(3) = "5" Or startBud.elementPar(3) = "6") And (Trim(startBud.element(5)) <> "0,00" Or Trim(startBud.element(10)) <> "0,00" Or Trim(startBud.element(11)) <> "0,00" Or Trim(startBud.element(20)) <> "0,00" Or Trim(startBud.element(12)) <> "0,00" Or Trim(startBud.element(13)) <> "0,00" Or Trim(startBud.element(27)) <> "0,00" Or Trim(startBud.element(30)) <> "0,00" Or Trim(startBud.element(23)) <> "0,00") Then
-                data01 = True
+                LigneRetenue = True
             End If
 
-            If data01 Then
+            If LigneRetenue Then
                 ' Compt is both the next index and the number of lines kept. If no line is kept,
                 ' LigneBudget stays Nothing.
                 If startBud.Compt = 0 Then
@@ -1592,7 +1592,7 @@ Public Class Budget
             Exit Sub
         End If
         ' The message appears only for interactive runs.
-        If print = False Then
+        If ModeAutomatique = False Then
             MsgBox("Fichier généré . Mémorisé dans C:\tmp\Budget.xml")
         End If
 

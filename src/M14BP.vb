@@ -1522,86 +1522,86 @@ Module M14BP
 
 
     Public Function A12()
-        Dim FondEuropen As New TFondEuropeen
+        Dim FondEuropeen As New TFondEuropeen
 
-        FondEuropen.LibFondsEuropeen = New Base_Texte100
-        FondEuropen.LibFondsEuropeen.V = element(7)
+        FondEuropeen.LibFondsEuropeen = New Base_Texte100
+        FondEuropeen.LibFondsEuropeen.V = element(7)
 
-        FondEuropen.CodDestFonds = New ATCodDestFonds
+        FondEuropeen.CodDestFonds = New ATCodDestFonds
         ' The destination is one-based: "01" gives 0.
-        FondEuropen.CodDestFonds.V = [Enum].Parse(GetType(ATCodDestFondsV), Str(CInt(element(8) - 1)))
-        FondEuropen.CodRDDJust = New ATCodRDDJust
-        FondEuropen.CodRDDJust.V = [Enum].Parse(GetType(ATCodRDDJustV), element(9))
+        FondEuropeen.CodDestFonds.V = [Enum].Parse(GetType(ATCodDestFondsV), Str(CInt(element(8) - 1)))
+        FondEuropeen.CodRDDJust = New ATCodRDDJust
+        FondEuropeen.CodRDDJust.V = [Enum].Parse(GetType(ATCodRDDJustV), element(9))
 
         ' The field layout depends on the destination and direction pair. Pairs other than the
         ' five below keep only the codes and the amount. In the DJ cases CodArticle is written as
         ' empty text.
         If element(8) = "01" And element(9) = "R" Then
 
-            FondEuropen.LibOper = New Base_Texte100
-            FondEuropen.LibOper.V = element(1)
+            FondEuropeen.LibOper = New Base_Texte100
+            FondEuropeen.LibOper.V = element(1)
 
-            FondEuropen.CodArticle = New Base_Texte30
-            FondEuropen.CodArticle.V = element(2)
+            FondEuropeen.CodArticle = New Base_Texte30
+            FondEuropeen.CodArticle.V = element(2)
 
         End If
 
         If element(8) = "01" And element(9) = "D" Then
-            FondEuropen.LibMesure = New Base_Texte100
-            FondEuropen.LibMesure.V = element(1)
+            FondEuropeen.LibMesure = New Base_Texte100
+            FondEuropeen.LibMesure.V = element(1)
 
-            FondEuropen.LibBenef = New Base_Texte100
-            FondEuropen.LibBenef.V = element(2)
-            FondEuropen.LibOper = New Base_Texte100
-            FondEuropen.LibOper.V = element(3)
-            FondEuropen.CodArticle = New Base_Texte30
-            FondEuropen.CodArticle.V = element(4)
+            FondEuropeen.LibBenef = New Base_Texte100
+            FondEuropeen.LibBenef.V = element(2)
+            FondEuropeen.LibOper = New Base_Texte100
+            FondEuropeen.LibOper.V = element(3)
+            FondEuropeen.CodArticle = New Base_Texte30
+            FondEuropeen.CodArticle.V = element(4)
 
 
         End If
 
         If element(8) = "01" And element(9) = "DJ" Then
-            FondEuropen.LibMesure = New Base_Texte100
-            FondEuropen.LibMesure.V = element(1)
-            FondEuropen.LibBenef = New Base_Texte100
-            FondEuropen.LibBenef.V = element(2)
-            FondEuropen.LibOper = New Base_Texte100
-            FondEuropen.LibOper.V = element(3)
-            FondEuropen.LibEmetteurs = New Base_Texte100
-            FondEuropen.LibEmetteurs.V = element(4)
-            FondEuropen.DtAcquit = New Base_Date
-            FondEuropen.DtAcquit.V = element(5)
-            FondEuropen.CodArticle = New Base_Texte30
-            FondEuropen.CodArticle.V = ""
+            FondEuropeen.LibMesure = New Base_Texte100
+            FondEuropeen.LibMesure.V = element(1)
+            FondEuropeen.LibBenef = New Base_Texte100
+            FondEuropeen.LibBenef.V = element(2)
+            FondEuropeen.LibOper = New Base_Texte100
+            FondEuropeen.LibOper.V = element(3)
+            FondEuropeen.LibEmetteurs = New Base_Texte100
+            FondEuropeen.LibEmetteurs.V = element(4)
+            FondEuropeen.DtAcquit = New Base_Date
+            FondEuropeen.DtAcquit.V = element(5)
+            FondEuropeen.CodArticle = New Base_Texte30
+            FondEuropeen.CodArticle.V = ""
 
         End If
 
         If element(8) = "02" And element(9) = "R" Then
-            FondEuropen.CodArticle = New Base_Texte30
-            FondEuropen.CodArticle.V = element(1)
+            FondEuropeen.CodArticle = New Base_Texte30
+            FondEuropeen.CodArticle.V = element(1)
 
         End If
 
         If element(8) = "02" And element(9) = "DJ" Then
-            FondEuropen.LibMesure = New Base_Texte100
-            FondEuropen.LibMesure.V = element(1)
-            FondEuropen.LibOper = New Base_Texte100
-            FondEuropen.LibOper.V = element(2)
-            FondEuropen.LibEmetteurs = New Base_Texte100
-            FondEuropen.LibEmetteurs.V = element(3)
-            FondEuropen.DtAcquit = New Base_Date
-            FondEuropen.DtAcquit.V = element(5)
-            FondEuropen.CodArticle = New Base_Texte30
-            FondEuropen.CodArticle.V = ""
+            FondEuropeen.LibMesure = New Base_Texte100
+            FondEuropeen.LibMesure.V = element(1)
+            FondEuropeen.LibOper = New Base_Texte100
+            FondEuropeen.LibOper.V = element(2)
+            FondEuropeen.LibEmetteurs = New Base_Texte100
+            FondEuropeen.LibEmetteurs.V = element(3)
+            FondEuropeen.DtAcquit = New Base_Date
+            FondEuropeen.DtAcquit.V = element(5)
+            FondEuropeen.CodArticle = New Base_Texte30
+            FondEuropeen.CodArticle.V = ""
 
         End If
 
 
-        FondEuropen.MtFond = New Base_Montant
-        FondEuropen.MtFond.V = element(6)
+        FondEuropeen.MtFond = New Base_Montant
+        FondEuropeen.MtFond.V = element(6)
 
 
-        Return FondEuropen
+        Return FondEuropeen
     End Function
 
 

@@ -9,11 +9,11 @@ Imports System.Xml.Serialization
 Module ModUtile
 
     ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-    'Fonction qui sérialise l'objet de type startBud.BudgetDem, startBud.DecisionModifBud.startBud.BudgetInit ou startBud.DelibBud 
+    'Fonction qui sérialise l'objet de type BudgetDem, DecisionModifBud, BudgetInit ou DelibBud
     'dans le fichier spécifié
     '
     'Input
-    ' <aXml> : le fichier xml dans lequel on serialiser le startBud.BudgetDem 
+    ' <aXml> : le fichier xml dans lequel on serialiser le BudgetDem
     '
     'Comment : ObservableCollection ne peut etre sérialisé
     ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
@@ -144,7 +144,7 @@ Module ModUtile
     ' <aXml> : le chemin du fichier xml à deserialiser
     '
     ' Output
-    ' <object> de type startBud.BudgetDem startBud.DecisionModifBud.BudgetInit ou startBud.DelibBud
+    ' <object> de type BudgetDem, DecisionModifBud, BudgetInit ou DelibBud
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
     Public Function DeSerializeStrUtf8(ByVal aStr As String, ByVal aType As Type) As Object
 
@@ -189,7 +189,7 @@ Module ModUtile
     ' <aXml> : le chemin du fichier xml à deserialiser
     '
     ' Output
-    ' <object> de type startBud.BudgetDem startBud.DecisionModifBud.BudgetInit ou startBud.DelibBud
+    ' <object> de type BudgetDem, DecisionModifBud, BudgetInit ou DelibBud
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
     Public Function DeSerializeObject(ByVal filename As String, ByVal aType As Type) As Object
 

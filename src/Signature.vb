@@ -14,7 +14,7 @@ Module Signature
     'Effectue la signature électronique sur le document XML passé en paramètre
     '   <FileName>        : Chemin d'accès au document XML non signé
     '   <SignedFileName>  : Chemin d'accès au fichier XML résultant
-    '   <certificate>     : Certificat ayant la clé privé utilisée pour la signature
+    '   <CertificateSerie> : Numéro de série du certificat ayant la clé privée utilisée pour la signature
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
     Public Function SignXmlFile(ByVal FileName As String, _
        ByVal SignedFileName As String, _
@@ -31,12 +31,12 @@ Module Signature
             Throw New ArgumentNullException("SignedFileName")
         End If
         If (Nothing = CertificateSerie) Then
-            Throw New ArgumentNullException("SubjectName")
+            Throw New ArgumentNullException("CertificateSerie")
         End If
 
         ' The lookup is by serial number. The result is stored in the shared certificat, which
         ' QualifyingProperties later reads for the digest, issuer and serial.
-        certificat = GetCertificateBySubject(CertificateSerie)
+        certificat = GetCertificateBySerial(CertificateSerie)
         ' When no certificate matches, the user is told, no file is written and False is returned.
         If (certificat Is Nothing) Then
             MessageBox.Show("Le certificat est introuvable ", _
@@ -178,11 +178,11 @@ Module Signature
             Throw New ArgumentNullException("FileName")
         End If
         If Nothing = CertificateSerie Then
-            Throw New ArgumentNullException("CertificateSubject")
+            Throw New ArgumentNullException("CertificateSerie")
         End If
         ' The signature is checked against the certificate found in the user's store, not the one
         ' embedded in KeyInfo.
-        certificat = GetCertificateBySubject(CertificateSerie)
+        certificat = GetCertificateBySerial(CertificateSerie)
         If (certificat Is Nothing) Then
             MessageBox.Show("Le certificat est introuvable ", _
                "Erreur lecture certificat", _
@@ -220,13 +220,13 @@ Module Signature
     'Input
     '   <CertificateSerie>     : Numéro de série du certificat à rechercher
     '''''''''''''''''''''''''''''''''''''''''''''''''''''
-    Public Function GetCertificateBySubject(ByVal CertificateSerie As String) As X509Certificate2
+    Public Function GetCertificateBySerial(ByVal CertificateSerie As String) As X509Certificate2
         ' Matches the hexadecimal text from GetSerialNumberString using =, which is case-sensitive
         ' here. For example, "1A2B" matches but "1a2b" does not.
         Dim CertList As X509Certificate2Collection
 
         If (Nothing = CertificateSerie) Then
-            Throw New ArgumentNullException("CertificateSubject")
+            Throw New ArgumentNullException("CertificateSerie")
         End If
 
         Dim cert As X509Certificate2 = Nothing
@@ -356,7 +356,7 @@ Module Signature
         xadesSigningCertificate.AppendChild(xadesCert)
         '
         ' Here is the Signature Policy Identifier stuff
-        Dim xadesSignerPolicyIdentifier As XmlElement = xmlDoc.CreateElement("xad", "SignaturePolicyIdentifier", xadesUrl)
+        Dim xadesSignaturePolicyIdentifier As XmlElement = xmlDoc.CreateElement("xad", "SignaturePolicyIdentifier", xadesUrl)
         Dim xadesSignaturePolicyId As XmlElement = xmlDoc.CreateElement("ds", "SignaturePolicyId", xadesUrl)
 
         Dim xadesSigPolicyId As XmlElement = xmlDoc.CreateElement("xad", "SigPolicyId", xadesUrl)
@@ -392,7 +392,7 @@ Module Signature
         xadesSigPolicyQualifiers.AppendChild(xadesSigPolicyQualifier)
         xadesSignaturePolicyId.AppendChild(xadesSigPolicyQualifiers)
 
-        xadesSignerPolicyIdentifier.AppendChild(xadesSignaturePolicyId)
+        xadesSignaturePolicyIdentifier.AppendChild(xadesSignaturePolicyId)
 
         '
         ' here is the signature place 
@@ -430,7 +430,7 @@ Module Signature
         ' SignaturePolicyIdentifier, SignatureProductionPlace, SignerRole. Reordering them makes
         ' the block invalid against that schema.
         xadesSignedSignatureProperties.AppendChild(xadesSigningCertificate)
-        xadesSignedSignatureProperties.AppendChild(xadesSignerPolicyIdentifier)
+        xadesSignedSignatureProperties.AppendChild(xadesSignaturePolicyIdentifier)
         xadesSignedSignatureProperties.AppendChild(xadesSignatureProdPlace)
         xadesSignedSignatureProperties.AppendChild(xadesSignerRole)
         xadesSignedProperties.AppendChild(xadesSignedSignatureProperties)

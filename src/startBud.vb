@@ -29,7 +29,7 @@ Module startBud
     Public ComptPat As Integer
     Public ComptCroi As Integer
     Public ComptVent As Integer
-    Public EnvExp As String 'enveloppe expediteur
+    Public EnvExp As String 'dossier de l'export (variable M14EXP)
 
     Public NoFich As Integer 'Compteur du N° de fichier
     Public Buffer As String

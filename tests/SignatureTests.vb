@@ -95,8 +95,8 @@ Public Class SignatureTests
     End Sub
 
     <Fact>
-    Public Sub GetCertificateBySubjectMatchesTheSerialCaseSensitively()
-        Assert.Equal(TestCertificate.Serial, Signature.GetCertificateBySubject(TestCertificate.Serial).GetSerialNumberString())
-        Assert.Null(Signature.GetCertificateBySubject(TestCertificate.Serial.ToLower()))
+    Public Sub GetCertificateBySerialMatchesTheSerialCaseSensitively()
+        Assert.Equal(TestCertificate.Serial, Signature.GetCertificateBySerial(TestCertificate.Serial).GetSerialNumberString())
+        Assert.Null(Signature.GetCertificateBySerial(TestCertificate.Serial.ToLower()))
     End Sub
 End Class
