@@ -1,12 +1,12 @@
 Imports System.IO
 
 ''' <summary>
-''' Job 23: the ModUtile writers and readers.
+''' The ModUtile writers and readers.
 ''' </summary>
 Public Class DocumentTests
 
     <Fact>
-    Public Sub Job23_DocumentsAreWrittenInLatin1AndReadBackWithTheirValues()
+    Public Sub DocumentsAreWrittenInLatin1AndReadBackWithTheirValues()
         Const Label As String = "Régie ""de l'eau"" à Sète"
         Dim folder As String = NewFolder()
         Dim document As New TDocumentBudgetaire With {

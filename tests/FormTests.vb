@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 1 to 4, 6 and 7: the Budget form shown over an export as Sub main shows it, and used the
+''' The Budget form shown over an export as Sub main shows it, and used the
 ''' way its user does.
 ''' </summary>
 Public Class FormTests
@@ -14,7 +14,7 @@ Public Class FormTests
     End Function
 
     <Fact>
-    Public Sub Job01_OpeningShowsTheFormWithPrincipalCheckedAndTheDmNumberOfType6()
+    Public Sub OpeningShowsTheFormWithPrincipalCheckedAndTheDmNumberOfType6()
         Dim seen As New List(Of Object)
         Dim run = ShowForm(Attended("type6"),
             Sub(form)
@@ -28,7 +28,7 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub Job02_AMissingOrEmptyExportIsRefusedWithAMessage()
+    Public Sub AMissingOrEmptyExportIsRefusedWithAMessage()
         Dim missing = ShowForm(Nothing)
         Assert.Equal({"Erreur ouverture Fichier BudgetDem"}, missing.Messages)
         Assert.False(missing.WroteDocument)
@@ -38,7 +38,7 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub Job03_ValiderWritesTheDocumentSaysWhereAndCloses()
+    Public Sub ValiderWritesTheDocumentSaysWhereAndCloses()
         Dim run = ShowForm(Attended(), Sub(form) form.Valider.PerformClick())
         Assert.Equal({"Fichier généré . Mémorisé dans C:\tmp\Budget.xml"}, run.Messages)
         Assert.False(run.StayedOpen)
@@ -57,7 +57,7 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub Job04_ADecisionModificativeWithoutItsNumberIsRefused()
+    Public Sub ADecisionModificativeWithoutItsNumberIsRefused()
         Dim lines As String() = Attended()
         lines(0) = WithField(lines(0), 3, "5")
         Dim box As String = Nothing
@@ -73,7 +73,7 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub Job06_AnnulerClosesTheFormAndWritesNothing()
+    Public Sub AnnulerClosesTheFormAndWritesNothing()
         Dim run = ShowForm(Attended(), Sub(form) form.Annuler.PerformClick())
         Assert.Empty(run.Messages)
         Assert.False(run.StayedOpen)
@@ -81,7 +81,7 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub Job07_AnnexeAndPrincipalStayExclusiveAndAnnexeGivesAnAnnexBudget()
+    Public Sub AnnexeAndPrincipalStayExclusiveAndAnnexeGivesAnAnnexBudget()
         Dim boxes As New List(Of Boolean)
         Dim run = ShowForm(Attended(),
             Sub(form)

@@ -8,7 +8,7 @@ Public Class GeneratedExports
 End Class
 
 ''' <summary>
-''' Jobs 5 and 8 to 20: the document that an unattended run writes, section by section, against
+''' The document that an unattended run writes, section by section, against
 ''' the values of the exports in data/.
 ''' </summary>
 Public Class GenerationTests
@@ -23,14 +23,14 @@ Public Class GenerationTests
     End Sub
 
     <Fact>
-    Public Sub Job05_AnUnattendedRunWritesTheWholeDocumentWithoutAMessage()
+    Public Sub AnUnattendedRunWritesTheWholeDocumentWithoutAMessage()
         ' Generate fails when Budget.exe waits on a message box instead of ending by itself.
         Assert.Equal("78", T1.VersionSchema.V)
         Assert.Equal(27, GetType(TAnnexes).GetFields().Count(Function(f) f.GetValue(A1) IsNot Nothing))
     End Sub
 
     <Fact>
-    Public Sub Job08_HeaderDecisionAndGeneralInformationComeFromTheCollectivityAndExerciseLines()
+    Public Sub HeaderDecisionAndGeneralInformationComeFromTheCollectivityAndExerciseLines()
         Assert.Equal("Commune de Verif", T1.EnTeteDocBudgetaire.LibelleColl.V)
         Assert.Equal("Tresorerie Verif", T1.EnTeteDocBudgetaire.LibellePoste.V)
         Assert.Equal("0750079", T1.EnTeteDocBudgetaire.IdPost.V)
@@ -58,7 +58,7 @@ Public Class GenerationTests
     End Sub
 
     <Fact>
-    Public Sub Job09_EachBudgetLineWithAnAmountForTheTypeGivesALigneBudget()
+    Public Sub EachBudgetLineWithAnAmountForTheTypeGivesALigneBudget()
         Dim lines As TLigneBudget() = T1.Budget.LigneBudget
         Assert.Equal({"6061", "7311", "2313", "2315", "66112", "4581", "2041", "2804"}, lines.Select(Function(l) l.Nature.V))
         Assert.Equal(TCodRDV.R, lines(1).CodRD.V)
@@ -74,7 +74,7 @@ Public Class GenerationTests
     End Sub
 
     <Fact>
-    Public Sub Job10_TheSommaireMarksTheCodesOfTheSomLine()
+    Public Sub TheSommaireMarksTheCodesOfTheSomLine()
         Dim present = Function(d As TDocumentBudgetaire) d.Budget.Annexes.DATA_SOMMAIRE.Where(Function(s) s.Present.V).Select(Function(s) s.CodeAnnexe.V)
         Assert.Equal(39, A1.DATA_SOMMAIRE.Length)
         Assert.Equal({"IV-A1", "IV-A2.1", "IV-A2.3", "IV-A3", "IV-B1.1", "IV-C1", "IV-D2"}, present(T1))
@@ -85,7 +85,7 @@ Public Class GenerationTests
     End Sub
 
     <Fact>
-    Public Sub Job11_LoansDebtAndTreasuryComeFromTheA2AndB1Records()
+    Public Sub LoansDebtAndTreasuryComeFromTheA2AndB1Records()
         ' Two A2_1, two A2_3, two A2_4, two A2_5, two A2_6, two A2_8 of three, two A2_9, two B1_1, two B1_2.
         Dim loans As TEmprunt() = A1.DATA_EMPRUNT
         Assert.Equal(18, loans.Length)
@@ -109,7 +109,7 @@ Public Class GenerationTests
     End Sub
 
     <Fact>
-    Public Sub Job12_AmortisationMethodsAndProvisionsComeFromA3A4AndA5()
+    Public Sub AmortisationMethodsAndProvisionsComeFromA3A4AndA5()
         Assert.Equal({"A3.1.1", "A3.2.1"}, A1.DATA_AMORTISSEMENT_METHODE.Select(Function(a) a.LibBienAmort.V))
         Assert.Equal(10, A1.DATA_AMORTISSEMENT_METHODE(1).DureeBienAmort.V)
         Dim info = T1.Budget.InformationsGenerales.ToDictionary(Function(i) i.Code, Function(i) i.V)
@@ -130,7 +130,7 @@ Public Class GenerationTests
     End Sub
 
     <Fact>
-    Public Sub Job13_BreakdownsComeFromTheA7AndA11RecordsAndA73OnlyAboveType2()
+    Public Sub BreakdownsComeFromTheA7AndA11RecordsAndA73OnlyAboveType2()
         Assert.Equal({"A711.1.6", "A711.2.6", "A712.1.6", "A712.2.6", "A721.1.6", "A721.2.6", "A722.1.6", "A722.2.6", "A11.1.2", "A11.2.2"},
                      A1.DATA_VENTILATION.Select(Function(v) v.CodArticle.V))
         Assert.Equal("Service eau et assainissement", A1.DATA_VENTILATION(0).NomService.V)
@@ -144,7 +144,7 @@ Public Class GenerationTests
     End Sub
 
     <Fact>
-    Public Sub Job14_ChargesThirdPartiesAndAssetsComeFromA8A9AndA10()
+    Public Sub ChargesThirdPartiesAndAssetsComeFromA8A9AndA10()
         Assert.Equal({"A8.1.2", "A8.2.2"}, A1.DATA_CHARGE.Select(Function(c) c.NatDepTransf.V))
         Assert.Equal(ATCodTypeChargeV.Item02, A1.DATA_CHARGE(1).CodTypeCharge.V)
         Assert.Equal(210401.51D, A1.DATA_CHARGE(0).MtDepTransf.V)
@@ -162,7 +162,7 @@ Public Class GenerationTests
     End Sub
 
     <Fact>
-    Public Sub Job15_EuropeanFundsComeFromA12()
+    Public Sub EuropeanFundsComeFromA12()
         Dim funds As TFondEuropeen() = A1.DATA_FOND_EUROPEEN
         Assert.Equal({"A12.1.7", "A12.2.7", "A12.3.7", "A12.4.7", "A12.5.7"}, funds.Select(Function(f) f.LibFondsEuropeen.V))
         Assert.Equal("A12.1.2", funds(0).CodArticle.V)
@@ -174,7 +174,7 @@ Public Class GenerationTests
     End Sub
 
     <Fact>
-    Public Sub Job16_CommitmentsComeFromTheB1B2AndB3Records()
+    Public Sub CommitmentsComeFromTheB1B2AndB3Records()
         Assert.Equal({"B1_3.1.3", "B1_3.2.3"}, A1.DATA_CREDIT_BAIL.Select(Function(c) c.NatBienContr.V))
         Assert.Equal(ATTypContrCredBailV.I, A1.DATA_CREDIT_BAIL(1).CodTypContr.V)
         Assert.Equal({"B1_4.1.1", "B1_4.2.1"}, A1.DATA_PPP.Select(Function(p) p.LibContr.V))
@@ -194,7 +194,7 @@ Public Class GenerationTests
     End Sub
 
     <Fact>
-    Public Sub Job17_StaffComesFromThePerAndPersRecords()
+    Public Sub StaffComesFromThePerAndPersRecords()
         Dim staff As TPersonnel() = A1.DATA_PERSONNEL
         Assert.Equal({"PER.1.1", "PER.1.1", "PER.1.1", "PER.1.1", "PER.2.1", "PER.2.1", "PER.2.1",
                       "PER.3.1", "PER.3.1", "PER.3.1", "PER.3.1", "PERS.1.2", "PERS.2.2"}, staff.Select(Function(p) p.EmploiGradeAgent.V))
@@ -207,7 +207,7 @@ Public Class GenerationTests
     End Sub
 
     <Fact>
-    Public Sub Job18_TrainingBodiesAndConsolidationComeFromTheCRecords()
+    Public Sub TrainingBodiesAndConsolidationComeFromTheCRecords()
         Assert.Equal({"C1_2.1.1", "C1_2.2.1"}, A1.DATA_FORMATION.Select(Function(f) f.NomElu.V))
         Assert.Equal({"C2.1.1", "C2.2.1"}, A1.DATA_ORGANISME_ENG.Select(Function(o) o.NatEng.V))
         Assert.Equal(ATCodNatEngOrganismeEngV.Item99, A1.DATA_ORGANISME_ENG(1).CodNatEng.V)
@@ -224,7 +224,7 @@ Public Class GenerationTests
     End Sub
 
     <Fact>
-    Public Sub Job19_TaxationComesFromD1()
+    Public Sub TaxationComesFromD1()
         Dim taxes As TFiscalite() = A1.DATA_FISCALITE
         Assert.Equal({"D1.1.2", "D1.2.2", "D1.3.2"}, taxes.Select(Function(t) t.LibTaxe.V))
         Assert.Equal({"Item02", "Item08", "Item99"}, taxes.Select(Function(t) t.CodSousTypContrib.V.ToString()))
@@ -233,7 +233,7 @@ Public Class GenerationTests
     End Sub
 
     <Fact>
-    Public Sub Job20_TheVoteAndTheSignatoriesComeFromSignAndSitr()
+    Public Sub TheVoteAndTheSignatoriesComeFromSignAndSitr()
         Dim vote As TSignature = A1.DATA_SIGNATURE.SIGNATURE
         Assert.Equal({29, 25, 24, 20, 3, 1}, {vote.NbrMembExer.V, vote.NbrMembPresent.V, vote.NbrSuffExprime.V, vote.NbrVotePour.V, vote.NbrVoteContre.V, vote.NbrVoteAbstention.V})
         Assert.Equal(New Date(1996, 1, 7), vote.DtConvoc.V)

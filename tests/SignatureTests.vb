@@ -20,7 +20,7 @@ Public Class TestCertificate
 End Class
 
 ''' <summary>
-''' Jobs 21 and 22: signing a document and checking its signature.
+''' Signing a document and checking its signature.
 ''' </summary>
 Public Class SignatureTests
     Implements IClassFixture(Of TestCertificate)
@@ -42,7 +42,7 @@ Public Class SignatureTests
     End Function
 
     <Fact>
-    Public Sub Job21_SignXmlFileAppendsAnEnvelopedXadesSignatureThatTheDocumentKeeps()
+    Public Sub SignXmlFileAppendsAnEnvelopedXadesSignatureThatTheDocumentKeeps()
         ' The signing time is written in UTC, whatever the zone of the machine.
         Dim zone As String = Environment.GetEnvironmentVariable("TZ")
         Dim signedAt As Date = Date.UtcNow
@@ -84,7 +84,7 @@ Public Class SignatureTests
     End Sub
 
     <Fact>
-    Public Sub Job22_VerifyXmlFileHoldsForAnIntactFileOnly()
+    Public Sub VerifyXmlFileHoldsForAnIntactFileOnly()
         Signature.SignXmlFile(Unsigned(), Folder & "signed.xml", TestCertificate.Serial)
         Assert.True(Signature.VerifyXmlFile(Folder & "signed.xml", TestCertificate.Serial))
         File.WriteAllText(Folder & "changed.xml", File.ReadAllText(Folder & "signed.xml").Replace("V=""78""", "V=""79"""))
